@@ -286,31 +286,31 @@ Public Class OECollRegs
         With DataGridView1
             .Columns("rowid").Width = 35
             .Columns("DocDate").Width = 75
-            .Columns("brancode").Width = 35
+            .Columns("BranCode").Width = 35
             .Columns("DocType").Width = 35
             .Columns("DocNo").Width = 75
             .Columns("PrtyName").Width = 150
             .Columns("SperName").Width = 150
-            .Columns("collcash").Width = 45
-            .Columns("collcash").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            .Columns("collcheq").Width = 45
-            .Columns("collcheq").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            .Columns("collcard").Width = 65
-            .Columns("collcard").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            .Columns("collonline").Width = 45
-            .Columns("collonline").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            .Columns("collamnt").Width = 65
-            .Columns("collamnt").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns("CollCash").Width = 45
+            .Columns("CollCash").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns("CollCheq").Width = 45
+            .Columns("CollCheq").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns("CollCard").Width = 65
+            .Columns("CollCard").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns("CollOnline").Width = 45
+            .Columns("CollOnline").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns("CollAmnt").Width = 65
+            .Columns("CollAmnt").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns("RfndAmnt").Width = 45
             .Columns("RfndAmnt").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         End With
 
         Me.Cursor = Cursors.Default
 
-        ' An error here stops only the sum that failed; that box then keeps its earlier text.
+        ' With no rows a sum is DBNull, which shows as an empty box.
         On Error Resume Next
-        tec.Text = dtTable.Compute("sum(collamnt)", "")
-        tpay.Text = dtTable.Compute("sum(RfndAmnt)", "")
+        tec.Text = dtTable.Compute("sum(collamnt)", "").ToString
+        tpay.Text = dtTable.Compute("sum(RfndAmnt)", "").ToString
         On Error GoTo 0
 
         Me.Cursor = Cursors.Default
@@ -424,6 +424,16 @@ Public Class OECollRegs
         BranchList.ClearSelected()
         For i = 0 To BranchList.Items.Count - 1
             BranchList.SetItemCheckState(i, CheckState.Checked)
+        Next
+    End Sub
+
+    Private Sub vochtypeAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles vochtypeAll.Click, vochtypeNone.Click
+        Dim i As Integer
+
+        ' Select ALL checks every document type, Select None unchecks them all.
+        vochtypelist.ClearSelected()
+        For i = 0 To vochtypelist.Items.Count - 1
+            vochtypelist.SetItemChecked(i, sender Is vochtypeAll)
         Next
     End Sub
 
@@ -549,8 +559,8 @@ Public Class OECollRegs
             sbody.Append("</tr>")
         Next
 
-        ' The footer row has a fixed 16 cells and does not follow the grid columns. "Total :" goes
-        ' in the 13th cell, receipts in the 15th and refunds in the 16th.
+        ' The footer row has a fixed 13 cells, one for each grid column. "Total :" goes in the 11th
+        ' cell, receipts in the 12th (COLLAMNT) and refunds in the 13th (RFNDAMNT).
         sbody.Append("<tr align='center' valign='top'>")
         sbody.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
         sbody.Append("</td>")
@@ -573,13 +583,7 @@ Public Class OECollRegs
         sbody.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         sbody.Append("</td>")
         sbody.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
-        sbody.Append("</td>")
-        sbody.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
-        sbody.Append("</td>")
-        sbody.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         sbody.Append("Total : ")
-        sbody.Append("</td>")
-        sbody.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         sbody.Append("</td>")
 
         sbody.Append("<td align='center' valign='top' style='border: solid 1px black;'>")
