@@ -63,8 +63,8 @@ Public Class OECollRegsTests
         Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(sName).Value)).ToArray
     End Function
 
-    Private Shared Function Checked(ByVal l As CheckedListBox) As String()
-        Return l.CheckedItems.Cast(Of Object).Select(Function(o) o.ToString).ToArray
+    Private Shared Function Texts(ByVal items As IEnumerable) As String()
+        Return items.Cast(Of Object).Select(Function(o) o.ToString).ToArray
     End Function
 
     Private Shared Sub DoubleClickRow(ByVal g As DataGridView, ByVal iRow As Integer)
@@ -84,10 +84,10 @@ Public Class OECollRegsTests
     Public Sub Start_OpensFormWithTitleBranchesTypesAndSavedDates()
         Using f = OpenForm()
             Assert.Equal("Collection/Refund Register @ Demo Traders (admin) Ver. 1.0.0.0", f.Text)
-            Assert.Equal({"1 - Main", "2 - Pune"}, f.BranchList.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
-            Assert.Equal({"1 - Main"}, Checked(f.BranchList))
+            Assert.Equal({"1 - Main", "2 - Pune"}, Texts(f.BranchList.Items))
+            Assert.Equal({"1 - Main"}, Texts(f.BranchList.CheckedItems))
             Assert.True(f.BranchList.Visible)
-            Assert.Equal({"CRV - Customer Receipts", "CPV - Customer Payments"}, f.vochtypelist.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
+            Assert.Equal({"CRV - Customer Receipts", "CPV - Customer Payments"}, Texts(f.vochtypelist.Items))
             Assert.Equal(#11/1/2026#, f.datefm.Value.Date)
             Assert.Equal(#11/30/2026#, f.dateto.Value.Date)
         End Using
@@ -95,7 +95,7 @@ Public Class OECollRegsTests
         OEStart.Start.SetSession()
         Using f = OpenForm()
             Assert.False(f.BranchList.Visible)
-            Assert.Equal({"1 - Main"}, Checked(f.BranchList))
+            Assert.Equal({"1 - Main"}, Texts(f.BranchList.CheckedItems))
         End Using
     End Sub
 
@@ -239,15 +239,15 @@ Public Class OECollRegsTests
     Public Sub SelectButtons_SetBranchAndTypeChecks()
         Using f = OpenForm()
             f.BranAll.PerformClick()
-            Assert.Equal({"1 - Main", "2 - Pune"}, Checked(f.BranchList))
+            Assert.Equal({"1 - Main", "2 - Pune"}, Texts(f.BranchList.CheckedItems))
             f.cmdShowReport.PerformClick()
             Assert.Equal({"R1", "P1", "R3"}, Column(f.DataGridView1, "DocNo"))
             f.BranDefault.PerformClick()
-            Assert.Equal({"1 - Main"}, Checked(f.BranchList))
+            Assert.Equal({"1 - Main"}, Texts(f.BranchList.CheckedItems))
             f.vochtypeAll.PerformClick()
-            Assert.Equal(2, Checked(f.vochtypelist).Length)
+            Assert.Equal(2, Texts(f.vochtypelist.CheckedItems).Length)
             f.vochtypeNone.PerformClick()
-            Assert.Empty(Checked(f.vochtypelist))
+            Assert.Empty(Texts(f.vochtypelist.CheckedItems))
             f.cmdShowReport.PerformClick()
             Assert.Equal({"R1", "P1"}, Column(f.DataGridView1, "DocNo"))
         End Using
