@@ -157,14 +157,15 @@ Public Class OECollRegs
         On Error GoTo 0
         ' The count is the number of days from the start date through today. Example: with a limit
         ' of 90 and a start 100 days back, the count is 101. The start then moves to today minus
-        ' 90 and the end to 30 days after that, and the report does not run.
+        ' 89, the earliest start the limit allows, and the end to 30 days after that, and the
+        ' report does not run.
         If sReportLimitDays <> 0 Then
             icount = 0
             icount = DateDiff(DateInterval.Day, mdatefm, Now)
             icount = icount + 1
             If icount > sReportLimitDays Then
                 maxdate = Now
-                mdatefm = maxdate.AddDays(sReportLimitDays * -1)
+                mdatefm = maxdate.AddDays((sReportLimitDays - 1) * -1)
                 mdateto = mdatefm.AddDays(30)
                 MsgBox("Please dont use date beyond { " & Format$(mdatefm, sDtFormatMMM) & " } ")
                 datefm.Value = mdatefm
@@ -178,7 +179,7 @@ Public Class OECollRegs
             If Len(Trim(sbranlist)) <> 0 Then
                 sbranlist = sbranlist & ","
             End If
-            sbranlist = sbranlist & Microsoft.VisualBasic.Left(UCase(varname.ToString), 1)
+            sbranlist = sbranlist & Val(varname.ToString)
         Next
         If Not Len(Trim(sbranlist)) > 0 Then
             MsgBox("Invalid Branch Selection!")
@@ -353,6 +354,7 @@ Public Class OECollRegs
             With New ShowHTMLRpt
                 .WebBrowser1.DocumentText = bodetails
                 .ShowDialog()
+                .Dispose()
             End With
         End If
     End Sub
@@ -443,9 +445,9 @@ Public Class OECollRegs
         BranchList.ClearSelected()
         For i = 0 To BranchList.Items.Count - 1
             BranchList.SelectedItem = i
-            ' The first character of the item is compared as a number through Val, so a letter
-            ' code counts as 0.
-            If Val(Microsoft.VisualBasic.Left(UCase(BranchList.Items(i).ToString), 1)) = sBranCode Then
+            ' The code before " - " is compared as a number through Val, so a letter code counts
+            ' as 0.
+            If Val(BranchList.Items(i).ToString) = sBranCode Then
                 BranchList.SetItemCheckState(i, CheckState.Checked)
             Else
                 BranchList.SetItemCheckState(i, CheckState.Unchecked)

@@ -57,7 +57,8 @@ Public Module modSession
         With New frmHelp
             .Text = sKind
             .DataGridView1.DataSource = getdataseq(dsnCompType, dsnCompStr, sQuery & " order by acctcode", sBran)
-            If .ShowDialog() = DialogResult.OK Then Return .DataGridView1.CurrentRow.Cells(sField).Value
+            If .ShowDialog() = DialogResult.OK Then sCurrent = .DataGridView1.CurrentRow.Cells(sField).Value
+            .Dispose()
         End With
         Return sCurrent
     End Function
@@ -70,17 +71,20 @@ Public Module modSession
             .Text = sDocType & " " & sDocNo
             .DataGridView1.DataSource = getdataseq(dsnCompType, dsnCompStr, "select * from OEMast" & sYearTag & " where brancode=@p0 and doctype=@p1 and docno=@p2", iBranCode, sDocType, sDocNo)
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
     ''' <summary>
-    ''' Writes the grid's headers and rows, as shown, to sFileName as comma-separated lines.
+    ''' Writes the grid's headers and rows, as shown, to sFileName as comma-separated lines. A value
+    ''' that holds a comma or a quote is quoted, its quotes doubled.
     ''' </summary>
     Public Sub ExportToCsV(ByVal dgv As DataGridView, ByVal sFileName As String)
         Dim sLines As New List(Of String)
+        Dim Field = Function(v As Object) If(CStr(v) Like "*[,""]*", """" & Replace(v, """", """""") & """", CStr(v))
         sLines.Add(String.Join(",", dgv.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText)))
         For Each r As DataGridViewRow In dgv.Rows
-            sLines.Add(String.Join(",", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue)))
+            sLines.Add(String.Join(",", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) Field(c.FormattedValue))))
         Next
         IO.File.WriteAllLines(sFileName, sLines)
     End Sub

@@ -7,13 +7,13 @@ Public Class OECollRegsTests
 
     Public Sub New()
         Db("delete from branches", "delete from glaccts", "delete from glmast", "delete from OEMast",
-           "insert into branches values (1,'Main'),(2,'Pune')",
-           "insert into glaccts values (1,'C001','Asha Stores'),(1,'C002','Bharat Traders'),(1,'S01','Ravi Sales'),(2,'C009','Pune Mart')",
+           "insert into branches values (1,'Main'),(12,'Pune')",
+           "insert into glaccts values (1,'C001','Asha Stores'),(1,'C002','Bharat Traders'),(1,'S01','Ravi Sales'),(12,'C009','Pune Mart')",
            "insert into glmast values (1,'JV','10','S01')",
            "insert into OEMast values (1,'CRV','R1','2026-11-10','C001','JV','10',300,200,0,0,500,0)," &
            "(1,'CPV','P1','2026-11-11','C002',null,null,200,0,0,0,200,null)," &
            "(1,'CRV','R2','2026-11-12','C002',null,null,0,100,0,0,100,1)," &
-           "(2,'CRV','R3','2026-11-12','C009',null,null,75,0,0,0,75,0)," &
+           "(12,'CRV','R3','2026-11-12','C009',null,null,75,0,0,0,75,0)," &
            "(1,'CRV','R4','2026-10-31','C001',null,null,60,0,0,0,60,0)")
         OEStart.Start.SetSession()
         IO.File.WriteAllText(IO.Path.Combine(sStartupPath, "parameters", "datefm.txt"), "2026-11-01")
@@ -84,14 +84,14 @@ Public Class OECollRegsTests
     Public Sub Start_OpensFormWithTitleBranchesTypesAndSavedDates()
         Using f = OpenForm()
             Assert.Equal("Collection/Refund Register @ Demo Traders (admin) Ver. 1.0.0.0", f.Text)
-            Assert.Equal({"1 - Main", "2 - Pune"}, Texts(f.BranchList.Items))
+            Assert.Equal({"1 - Main", "12 - Pune"}, Texts(f.BranchList.Items))
             Assert.Equal({"1 - Main"}, Texts(f.BranchList.CheckedItems))
             Assert.True(f.BranchList.Visible)
             Assert.Equal({"CRV - Customer Receipts", "CPV - Customer Payments"}, Texts(f.vochtypelist.Items))
             Assert.Equal(#11/1/2026#, f.datefm.Value.Date)
             Assert.Equal(#11/30/2026#, f.dateto.Value.Date)
         End Using
-        Db("delete from branches where brancode=2")
+        Db("delete from branches where brancode=12")
         OEStart.Start.SetSession()
         Using f = OpenForm()
             Assert.False(f.BranchList.Visible)
@@ -147,19 +147,22 @@ Public Class OECollRegsTests
     <Fact>
     Public Sub Show_RefusesNoBranchAndAStartPastTheReportLimit()
         Using f = OpenForm()
-            f.BranchList.SetItemChecked(0, False)
-            OnMsgBox()
-            f.cmdShowReport.PerformClick()
-            Assert.Equal({"Invalid Branch Selection!"}, Messages.ToArray)
-            Assert.Null(f.DataGridView1.DataSource)
-            f.BranchList.SetItemChecked(0, True)
             sReportLimitDays = 90
             f.datefm.Value = Today.AddDays(-100)
             OnMsgBox()
             f.cmdShowReport.PerformClick()
-            Assert.StartsWith("Please dont use date beyond", Messages(1))
-            Assert.Equal(Today.AddDays(-90), f.datefm.Value.Date)
-            Assert.Equal(Today.AddDays(-60), f.dateto.Value.Date)
+            Assert.StartsWith("Please dont use date beyond", Messages(0))
+            Assert.Equal(Today.AddDays(-89), f.datefm.Value.Date)
+            Assert.Equal(Today.AddDays(-59), f.dateto.Value.Date)
+            Assert.Null(f.DataGridView1.DataSource)
+            ' The moved dates pass; the next message is the branch's.
+            OnMsgBox()
+            f.cmdShowReport.PerformClick()
+            Assert.NotNull(f.DataGridView1.DataSource)
+            f.DataGridView1.DataSource = Nothing
+            f.BranchList.SetItemChecked(0, False)
+            f.cmdShowReport.PerformClick()
+            Assert.Equal("Invalid Branch Selection!", Messages(1))
             Assert.Null(f.DataGridView1.DataSource)
         End Using
     End Sub
@@ -190,6 +193,7 @@ Public Class OECollRegsTests
     Public Sub Export_SavesTheGridToTheChosenFile()
         Dim sFile = IO.Path.Combine(IO.Path.GetTempPath, "oecollregs-export.xls")
         IO.File.Delete(sFile)
+        Db("update glaccts set acctdesc='Bharat Traders, Pune' where acctcode='C002'")
         Using f = OpenForm()
             OnMsgBox()
             f.CompanyProfileToolStripMenuItem.PerformClick()
@@ -205,7 +209,7 @@ Public Class OECollRegsTests
         Dim aLines = IO.File.ReadAllLines(sFile)
         Assert.Equal(3, aLines.Length)
         Assert.Equal("rowid,DocDate,BranCode,DocType,DocNo,PrtyName,SperName,CollCash,CollCheq,CollCard,CollOnline,CollAmnt,RfndAmnt", aLines(0))
-        Assert.EndsWith(",1,CPV,P1,Bharat Traders,,-200.00,0.00,0.00,0.00,0.00,200.00", aLines(2))
+        Assert.EndsWith(",1,CPV,P1,""Bharat Traders, Pune"",,-200.00,0.00,0.00,0.00,0.00,200.00", aLines(2))
     End Sub
 
     <Fact>
@@ -239,7 +243,7 @@ Public Class OECollRegsTests
     Public Sub SelectButtons_SetBranchAndTypeChecks()
         Using f = OpenForm()
             f.BranAll.PerformClick()
-            Assert.Equal({"1 - Main", "2 - Pune"}, Texts(f.BranchList.CheckedItems))
+            Assert.Equal({"1 - Main", "12 - Pune"}, Texts(f.BranchList.CheckedItems))
             f.cmdShowReport.PerformClick()
             Assert.Equal({"R1", "P1", "R3"}, Column(f.DataGridView1, "DocNo"))
             f.BranDefault.PerformClick()
