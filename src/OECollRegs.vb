@@ -49,7 +49,7 @@ Public Class OECollRegs
                 Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
     End Function
-    Private Sub GLTranlist_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub OECollRegs_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim validFname As String
         Dim sAsmDescription As String = ""
         Dim sAsmFile As String = Me.GetType.Assembly.GetName.Name
@@ -360,7 +360,7 @@ Public Class OECollRegs
     End Sub
 
 
-    Private Sub GLTranlist_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+    Private Sub OECollRegs_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -376,7 +376,7 @@ Public Class OECollRegs
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         Dim sDocNo As String = ""
         Dim sDocType As String = ""
-        Dim iBraNCode As Integer = 0
+        Dim iBranCode As Integer = 0
         If DataGridView1.RowCount <= 0 Then Exit Sub
         ' A negative row index is the header row.
         If e.RowIndex < 0 Then Exit Sub
@@ -385,17 +385,17 @@ Public Class OECollRegs
         ' not numeric therefore reaches ShowSourceDoc as 0.
         On Error Resume Next
         With DataGridView1
-            iBraNCode = .Rows(e.RowIndex).Cells("brancode").Value
+            iBranCode = .Rows(e.RowIndex).Cells("brancode").Value
             sDocType = .Rows(e.RowIndex).Cells("doctype").Value
             sDocNo = .Rows(e.RowIndex).Cells("docno").Value
         End With
 
         On Error GoTo 0
-        ShowSourceDoc(iBraNCode, sDocType, sDocNo)
+        ShowSourceDoc(iBranCode, sDocType, sDocNo)
     End Sub
 
-    Private Sub CompanyProfileToolStripMenuItem_Click(ByVal sender As System.Object, _
-          ByVal e As System.EventArgs) Handles CompanyProfileToolStripMenuItem.Click
+    Private Sub ExportToExcelToolStripMenuItem_Click(ByVal sender As System.Object, _
+          ByVal e As System.EventArgs) Handles ExportToExcelToolStripMenuItem.Click
         Dim AsSaveFile As SaveFileDialog
 
         If DataGridView1.Rows.Count <= 0 Then
@@ -408,7 +408,7 @@ Public Class OECollRegs
         AsSaveFile.FileName = Trim(Me.Name) & ".xls"
 
         If (AsSaveFile.ShowDialog() = DialogResult.OK) Then
-            ExportToCsV(DataGridView1, AsSaveFile.FileName)
+            ExportToCsv(DataGridView1, AsSaveFile.FileName)
         End If
     End Sub
 
@@ -471,7 +471,7 @@ Public Class OECollRegs
         AsSaveFile.FileName = Trim(Me.Name) & ".xls"
 
         If (AsSaveFile.ShowDialog() = DialogResult.OK) Then
-            ExportToCsV(DataGridView1, AsSaveFile.FileName)
+            ExportToCsv(DataGridView1, AsSaveFile.FileName)
         End If
     End Sub
 

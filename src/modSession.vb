@@ -79,7 +79,7 @@ Public Module modSession
     ''' Writes the grid's headers and rows, as shown, to sFileName as comma-separated lines. A value
     ''' that holds a comma or a quote is quoted, its quotes doubled.
     ''' </summary>
-    Public Sub ExportToCsV(ByVal dgv As DataGridView, ByVal sFileName As String)
+    Public Sub ExportToCsv(ByVal dgv As DataGridView, ByVal sFileName As String)
         Dim sLines As New List(Of String)
         Dim Field = Function(v As Object) If(CStr(v) Like "*[,""]*", """" & Replace(v, """", """""") & """", CStr(v))
         sLines.Add(String.Join(",", dgv.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText)))

@@ -196,14 +196,14 @@ Public Class OECollRegsTests
         Db("update glaccts set acctdesc='Bharat Traders, Pune' where acctcode='C002'")
         Using f = OpenForm()
             OnMsgBox()
-            f.CompanyProfileToolStripMenuItem.PerformClick()
+            f.ExportToExcelToolStripMenuItem.PerformClick()
             Assert.Equal({"No Data Exist to Export!"}, Messages.ToArray)
             f.cmdShowReport.PerformClick()
             OnModal("DialogForm", Sub(w)
                                       Descendants(Of ComboBox)(w).First(Function(c) c.Text = "OECollRegs.xls").Text = sFile
                                       Descendants(Of Button)(w).First(Function(b) b.Text = "Save").PerformClick()
                                   End Sub)
-            f.CompanyProfileToolStripMenuItem.PerformClick()
+            f.ExportToExcelToolStripMenuItem.PerformClick()
         End Using
         Assert.Null(Failure)
         Dim aLines = IO.File.ReadAllLines(sFile)
