@@ -201,7 +201,6 @@ Public Class OECollRegs
 
         Me.Cursor = Cursors.WaitCursor
         mQuery = ""
-        'newway start
         mQuery = mQuery & "select dt.DocDate,dt.BranCode,dt.DocType,dt.DocNo,dt.PrtyName,dt.SperName,"
         mQuery = mQuery & "dt.CollCash,dt.CollCheq,dt.CollCard,dt.CollOnline,dt.CollAmnt,dt.RfndAmnt "
         mQuery = mQuery & "from ("
@@ -227,7 +226,7 @@ Public Class OECollRegs
         If Len(Trim(fromdoctype)) > 0 Then
             mQuery = mQuery & "and a.doctype in(" & fromdoctype & ") "
         End If
-        If Not Len(Trim(acctcdfm.Text)) = 0 And Not Len(Trim(acctcdfm.Text)) = 0 Then
+        If Not Len(Trim(acctcdfm.Text)) = 0 Then
             ' Both ends of the range use the same code, so this works as an exact match on one
             ' customer.
             mQuery = mQuery & "and a.corrcode between '" & Replace(acctcdfm.Text, "'", "''") & "' and '" & Replace(acctcdfm.Text, "'", "''") & "' "
@@ -260,14 +259,13 @@ Public Class OECollRegs
         If Len(Trim(fromdoctype)) > 0 Then
             mQuery = mQuery & "and a.doctype in(" & fromdoctype & ") "
         End If
-        If Not Len(Trim(acctcdfm.Text)) = 0 And Not Len(Trim(acctcdfm.Text)) = 0 Then
+        If Not Len(Trim(acctcdfm.Text)) = 0 Then
             mQuery = mQuery & "and a.corrcode between '" & Replace(acctcdfm.Text, "'", "''") & "' and '" & Replace(acctcdfm.Text, "'", "''") & "' "
         End If
         If Len(Trim(spercode.Text)) <> 0 Then
             mQuery = mQuery & "and b.spercode='" & Replace(Trim(spercode.Text), "'", "''") & "' "
         End If
         mQuery = mQuery & ") dt "
-        'newway upto here
         mQuery = mQuery & "order by 1,2,3,4 "
 
         dtTable = New DataTable("RptTable")
