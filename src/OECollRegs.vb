@@ -15,7 +15,7 @@ Imports iTextSharp.text.pdf
 
 Public Class OECollRegs
     Private ActiInit As Integer = 0
-    Private misErrors As VariantType
+    Private misErrors As Integer
     Private mQuery As String
     Private mErrMessage As String
     Private AlowAdd As Boolean
@@ -32,7 +32,7 @@ Public Class OECollRegs
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
         Select Case msg.WParam.ToInt32
             Case Keys.Enter
-                Select Case Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Select Case Me.ActiveControl.GetType.Name.ToUpper
                     Case "TextBox".ToUpper
                         SendKeys.Send("{tab}")
                         Return True
@@ -52,8 +52,7 @@ Public Class OECollRegs
     Private Sub OECollRegs_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim validFname As String
         Dim sAsmDescription As String = ""
-        Dim sAsmFile As String = Me.GetType.Assembly.GetName.Name
-        sAsmFile = sAsmFile & ".dll"
+        Dim sAsmFile As String = Me.GetType.Assembly.GetName.Name & ".dll"
         ' The version shown in the title is read from the form's DLL under the component path. It
         ' stays empty when that file is missing.
         If System.IO.File.Exists(sComponentPath & "\" & sAsmFile) Then
@@ -77,12 +76,10 @@ Public Class OECollRegs
         ' Saved dates are optional. A missing or unreadable file leaves mdatefm or mdateto as they
         ' were.
         On Error Resume Next
-        validFname = ""
         validFname = sStartupPath + "\parameters" & "\datefm.txt"
         If IO.File.Exists(validFname) Then
             mdatefm = IO.File.ReadAllText(validFname)
         End If
-        validFname = ""
         validFname = sStartupPath + "\parameters" & "\dateto.txt"
         If IO.File.Exists(validFname) Then
             mdateto = IO.File.ReadAllText(validFname)
@@ -104,9 +101,9 @@ Public Class OECollRegs
             Next
         End With
         ' The branch picker and its buttons are shown only when there is more than one branch.
-        BranchList.Visible = IIf(snoofbranches > 1, True, False)
-        BranAll.Visible = IIf(snoofbranches > 1, True, False)
-        BranDefault.Visible = IIf(snoofbranches > 1, True, False)
+        BranchList.Visible = snoofbranches > 1
+        BranAll.Visible = snoofbranches > 1
+        BranDefault.Visible = snoofbranches > 1
 
         vochtypelist.Enabled = True
         vochtypelist.Items.Clear()
@@ -142,7 +139,6 @@ Public Class OECollRegs
     Private Sub cmdShowReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdShowReport.Click
         Dim fromdoctype As String
         Dim icount As Integer
-        Dim maxdate As Date
         Dim varname As Object
         Dim vartype As Object
 
@@ -160,12 +156,10 @@ Public Class OECollRegs
         ' 89, the earliest start the limit allows, and the end to 30 days after that, and the
         ' report does not run.
         If sReportLimitDays <> 0 Then
-            icount = 0
             icount = DateDiff(DateInterval.Day, mdatefm, Now)
             icount = icount + 1
             If icount > sReportLimitDays Then
-                maxdate = Now
-                mdatefm = maxdate.AddDays((sReportLimitDays - 1) * -1)
+                mdatefm = Now.AddDays((sReportLimitDays - 1) * -1)
                 mdateto = mdatefm.AddDays(30)
                 MsgBox("Please dont use date beyond { " & Format$(mdatefm, sDtFormatMMM) & " } ")
                 datefm.Value = mdatefm
@@ -268,7 +262,6 @@ Public Class OECollRegs
         mQuery = mQuery & ") dt "
         mQuery = mQuery & "order by 1,2,3,4 "
 
-        dtTable = New DataTable("RptTable")
         dtTable = getdataseq(dsnCompType, dsnCompStr, mQuery)
         DataGridView1.DataSource = dtTable.DefaultView
         With DataGridView1
@@ -346,7 +339,6 @@ Public Class OECollRegs
 
         If destout = 1 Or destout = 2 Then
             Me.Cursor = Cursors.Default
-            bodetails = ""
             bodetails = ConvertToHtmlFile()
             Me.Cursor = Cursors.Default
             With New ShowHTMLRpt
@@ -474,8 +466,6 @@ Public Class OECollRegs
     End Sub
 
     Private Function ConvertToHtmlFile() As String
-        Dim bodyhtm As String = ""
-        Dim scharter As String
         Dim sbody As System.Text.StringBuilder
 
         sbody = New System.Text.StringBuilder()
@@ -494,16 +484,11 @@ Public Class OECollRegs
 
         'Adding Company Details
         sbody.Append("<br />")
-        sbody.Append("<center><h1>" & System.Net.WebUtility.HtmlEncode(Convert.ToString(scompnameprint)) & "</center></h1>")
+        sbody.Append("<center><h1>" & System.Net.WebUtility.HtmlEncode(scompnameprint) & "</center></h1>")
         sbody.Append("<center><h3>Collection/Refund Register</center></h3>")
         sbody.Append("<center><h3>For the Period : " & Format$(datefm.Value, sDTDefaultFMT) & " - " & Format$(dateto.Value, sDTDefaultFMT) & "</center></h3>")
         sbody.Append("<br />")
 
-        scharter = ""
-        scharter = "ROWID,DOCDATE,BRANCODE,DOCTYPE,DOCNO,PRTYNAME,SPERNAME,"
-        scharter = scharter & "COLLCASH,COLLCHEQ,COLLCARD,COLLONLINE,COLLAMNT,RFNDAMNT"
-        Dim numcols As String = ""
-        numcols = "ROWID,COLLCASH,COLLCHEQ,COLLCARD,COLLONLINE,COLLAMNT,RFNDAMNT"
         sbody.Append("<p class='ex1'>")
         sbody.Append("<table width='100%' align='center' border='1px' cellpadding='5' cellspacing='0' ")
         sbody.Append("style='border: solid 1px blue; font-size: x-small;'>")
@@ -600,9 +585,7 @@ Public Class OECollRegs
 
         sbody.Append("</body>")
         sbody.Append("</html>")
-        bodyhtm = sbody.ToString()
-
-        ConvertToHtmlFile = bodyhtm
+        ConvertToHtmlFile = sbody.ToString()
     End Function
 
     ''' <summary>
